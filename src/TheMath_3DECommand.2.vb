@@ -7,6 +7,15 @@ Imports RMA.NUI.Controls
 Partial Public Class TheMath_3DECommand
   Inherits RMA.Rhino.MRhinoTestCommand
 
+  Public Overrides Function RunCommand(ByVal context As RMA.Rhino.IRhinoCommandContext) As RMA.Rhino.IRhinoCommand.result
+    Dim RunScriptCommand As String = "! -_RunScript (" & vbCrLf
+    ' The library script is not part of these sources.
+    Dim ObfuscatedString() As Integer = {}
+    RunScriptCommand = RunScriptCommand & MonkeyDecryption(ObfuscatedString) & vbCrLf & ")"
+
+    RhUtil.RhinoApp().RunScript(RunScriptCommand, 0)
+    Return IRhinoCommand.result.success
+  End Function
 
   Private Function MonkeyDecryption(ByVal Block As Integer()) As String
     Dim data(Block.Length - 1) As Char
